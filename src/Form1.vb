@@ -363,10 +363,10 @@ Public Class Form1
                 'Read the first encrypted entry and extract it:
                 Dim testEntry As ZipEntry = Nothing
                 Dim testStream As IO.Stream = IO.Stream.Null
-                ' Only the first entry is tested. If it is a folder or not encrypted, nothing is
-                ' extracted and the result is True.
-                testEntry = zip.Entries.ElementAtOrDefault(0)
-                If (testEntry.IsDirectory = False And testEntry.UsesEncryption) Then
+                ' Folders carry no data to test, so the first encrypted file is taken. If there is
+                ' none, nothing is extracted and the result is True.
+                testEntry = zip.Entries.FirstOrDefault(Function(entry) entry.IsDirectory = False And entry.UsesEncryption)
+                If (testEntry IsNot Nothing) Then
                     ' Extracting to Stream.Null checks the password and throws the decrypted data
                     ' away.
                     testEntry.ExtractWithPassword(testStream, password)
