@@ -1,0 +1,123 @@
+' The forms share one display and Form1's default instance, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestFiles
+    Public Function NewFolder() As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "rebuild-tests-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ' An encrypted zip whose first entry is a folder, as zip -r writes it.
+    Public Function EncryptedZip(ByVal folder As String, ByVal password As String) As String
+        Dim zipPath As String = IO.Path.Combine(folder, "secret.zip")
+        Using zip As New ZipFile()
+            zip.AddDirectoryByName("sub")
+            zip.Password = password
+            zip.AddEntry("sub/b.txt", "beta")
+            zip.Save(zipPath)
+        End Using
+        Return zipPath
+    End Function
+End Module
+
+Public Class RebuildTests
+    <Fact>
+    Public Sub ConcatenateFilesJoinsThePartsInTheOrderGiven()
+        Dim folder As String = NewFolder()
+        Dim parts As New List(Of String)
+        For Each name As String In {"b", "a", "c"}
+            parts.Add(IO.Path.Combine(folder, name))
+            IO.File.WriteAllText(parts.Last(), name & name)
+        Next
+        Dim joined As String = IO.Path.Combine(folder, "joined.zip")
+
+        Using form As New Rebuild.Form1()
+            form.ConcatenateFiles(joined, parts.ToArray())
+        End Using
+
+        Assert.Equal("bbaacc", IO.File.ReadAllText(joined))
+    End Sub
+
+    <Fact>
+    Public Sub WorkerExtractsEveryEntryAndSkipsOneThatClimbsOut()
+        Dim folder As String = NewFolder()
+        Dim dest As String = IO.Path.Combine(folder, "out")
+        IO.Directory.CreateDirectory(dest)
+        Dim zipPath As String = IO.Path.Combine(folder, "data.zip")
+        Using zip As New ZipFile()
+            zip.AddEntry("a.txt", "alpha")
+            zip.AddEntry("sub/b.txt", "beta")
+            zip.AddEntry("../x.txt", "escaped")
+            zip.Save(zipPath)
+        End Using
+
+        Using form As New Rebuild.Form1(), done As New Threading.ManualResetEvent(False)
+            ' Added after the form's own handler, so it runs once that handler has finished.
+            AddHandler form.BW.DoWork, Sub() done.Set()
+            form.Args = New Rebuild.Form1.WorkerOptions With {.Action = "UnzipFile", .ArquivoZipX = zipPath, .DestPathX = dest}
+            form.BW.RunWorkerAsync(form.Args)
+            Assert.True(done.WaitOne(30000), "the worker did not finish")
+        End Using
+
+        Assert.Equal("alpha", IO.File.ReadAllText(IO.Path.Combine(dest, "a.txt")))
+        Assert.Equal("beta", IO.File.ReadAllText(IO.Path.Combine(dest, "sub", "b.txt")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(folder, "x.txt")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(dest, "x.txt")))
+    End Sub
+End Class
+
+Public Class PasswordTests
+    <Fact>
+    Public Sub CheckZipPasswordTellsAWrongPasswordFromTheRightOne()
+        Dim folder As String = NewFolder()
+        Dim zipPath As String = EncryptedZip(folder, "secret")
+        Dim plainPath As String = IO.Path.Combine(folder, "plain.zip")
+        Using zip As New ZipFile()
+            zip.AddEntry("a.txt", "alpha")
+            zip.Save(plainPath)
+        End Using
+
+        Using form As New Rebuild.Form1()
+            Assert.False(form.CheckZipPassword(zipPath, ""))
+            Assert.False(form.CheckZipPassword(zipPath, "wrong"))
+            Assert.True(form.CheckZipPassword(zipPath, "secret"))
+            Assert.True(form.CheckZipPassword(plainPath, ""))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InputPassStaysOpenOnAWrongPasswordAndClosesWithOKOnTheRightOne()
+        Dim main As Rebuild.Form1 = Global.Rebuild.My.MyProject.Forms.Form1
+        main.Lang = 1
+        main.Args = New Rebuild.Form1.WorkerOptions With {.ArquivoZipX = EncryptedZip(NewFolder(), "secret")}
+
+        Using dialog As New Rebuild.InputPass()
+            dialog.Show()
+            dialog.Pass_TextBox.Text = "wrong"
+            dialog.OK_Button.PerformClick()
+            Assert.Equal(" *** Wrong password ***", dialog.PassError_Label.Text)
+            Assert.True(dialog.Visible)
+
+            dialog.Pass_TextBox.Text = "secret"
+            dialog.OK_Button.PerformClick()
+            Assert.Equal(DialogResult.OK, dialog.DialogResult)
+            Assert.False(dialog.Visible)
+        End Using
+        Assert.Equal("secret", main.Password)
+    End Sub
+End Class
+
+Public Class LanguageTests
+    <Fact>
+    Public Sub InputPassTextsFollowForm1Lang()
+        Global.Rebuild.My.MyProject.Forms.Form1.Lang = 2
+
+        Using dialog As New Rebuild.InputPass()
+            dialog.Show()
+            Assert.Equal("Tapez le mot de passe:", dialog.EnterPass_label.Text)
+            Assert.Equal("Annuler", dialog.Cancel_Button.Text)
+            Assert.Equal("Afficher les caractères", dialog.ShowChars_CheckBox.Text)
+        End Using
+    End Sub
+End Class
