@@ -131,6 +131,14 @@ Public Class Form1
 
     ' BW RUN WORKER COMPLETE
     Private Sub BW_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted
+        ' A stage that failed keeps its input: the parts or the zip are not deleted and no
+        ' success is shown.
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, T_Rebuild(Lang), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Close()
+            Exit Sub
+        End If
+
         ' Args is the same object given to the worker. Its Action decides which stage just
         ' finished.
         If (Args.Action = "MergeFiles") Then
@@ -204,7 +212,7 @@ Public Class Form1
         Next
 
         ' START PROCESSING
-        Using output As New IO.FileStream(OutputFile, IO.FileMode.Append, IO.FileAccess.Write)
+        Using output As New IO.FileStream(OutputFile, IO.FileMode.Create, IO.FileAccess.Write)
             ' Parts are written in array order, which is the sorted order built in Form1_Load.
             For Each InputFile As String In InputFiles
                 Using input As New IO.FileStream(InputFile, IO.FileMode.Open)
@@ -328,8 +336,8 @@ Public Class Form1
             Close()
         Else
 
-            ' Sort Split Files
-            SplitFiles.Sort()
+            ' Sort Split Files by the number after ".part", so part10 comes after part9
+            SplitFiles.Sort(Function(a, b) Val(IO.Path.GetExtension(a).Substring(5)).CompareTo(Val(IO.Path.GetExtension(b).Substring(5))))
 
             ' Ask for TARGET Folder
             Dim TargetFolder As String = BrowseFolderDialog(DestPath)

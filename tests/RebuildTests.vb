@@ -19,6 +19,26 @@ Public Module TestFiles
         End Using
         Return zipPath
     End Function
+
+    ' Starts a job and pumps messages until it is done, answering OK to every dialog but Form1
+    ' as a user would.
+    Public Sub RunUntil(ByVal start As Action, ByVal done As Func(Of Boolean))
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Using answer As New Timer With {.Interval = 200}
+            AddHandler answer.Tick, Sub()
+                                        For Each dialog As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                            If Not TypeOf dialog Is Rebuild.Form1 Then dialog.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            answer.Start()
+            start()
+            Dim watch As Stopwatch = Stopwatch.StartNew()
+            While Not done() And watch.Elapsed.TotalSeconds < 30
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+        End Using
+    End Sub
 End Module
 
 Public Class RebuildTests
@@ -31,12 +51,67 @@ Public Class RebuildTests
             IO.File.WriteAllText(parts.Last(), name & name)
         Next
         Dim joined As String = IO.Path.Combine(folder, "joined.zip")
+        IO.File.WriteAllText(joined, "left by a run that was stopped")
 
         Using form As New Rebuild.Form1()
             form.ConcatenateFiles(joined, parts.ToArray())
         End Using
 
         Assert.Equal("bbaacc", IO.File.ReadAllText(joined))
+    End Sub
+
+    <Fact>
+    Public Sub RebuildJoinsElevenPartsInNumberOrderAndUnzipsThem()
+        Dim folder As String = NewFolder()
+        Dim text As String = String.Join(",", Enumerable.Range(0, 3000))
+        Dim zipPath As String = IO.Path.Combine(NewFolder(), "data.zip")
+        Using zip As New ZipFile()
+            zip.AddEntry("a.txt", text)
+            zip.Save(zipPath)
+        End Using
+        ' part0 to part10: as text, part10 would sort before part2.
+        Dim bytes As Byte() = IO.File.ReadAllBytes(zipPath)
+        Dim size As Integer = bytes.Length \ 11 + 1
+        For part As Integer = 0 To 10
+            IO.File.WriteAllBytes(IO.Path.Combine(folder, "data.zip.part" & part), bytes.Skip(part * size).Take(size).ToArray())
+        Next
+
+        Dim startFolder As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = folder
+        Dim form As New Rebuild.Form1()
+        Try
+            RunUntil(AddressOf form.Show, Function() form.IsDisposed)
+        Finally
+            Environment.CurrentDirectory = startFolder
+        End Try
+
+        Assert.Equal(text, IO.File.ReadAllText(IO.Path.Combine(folder, "a.txt")))
+        Assert.Equal({"a.txt"}, IO.Directory.GetFiles(folder).Select(AddressOf IO.Path.GetFileName))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedStageKeepsItsPartsOrZip()
+        Dim folder As String = NewFolder()
+        Dim part As String = IO.Path.Combine(folder, "data.zip.part1")
+        IO.File.WriteAllText(part, "first part")
+        Dim zipPath As String = EncryptedZip(folder, "secret")
+        ' The merge meets a part that is gone; the unzip gets a wrong password.
+        For Each args As Rebuild.Form1.WorkerOptions In {
+            New Rebuild.Form1.WorkerOptions With {.Action = "MergeFiles", .ArquivoZipX = IO.Path.Combine(folder, "data.zip"), .DestPathX = folder, .SpliFiles = {part, IO.Path.Combine(folder, "data.zip.part2")}},
+            New Rebuild.Form1.WorkerOptions With {.Action = "UnzipFile", .ArquivoZipX = zipPath, .DestPathX = folder}}
+            Using form As New Rebuild.Form1()
+                Dim done As Boolean = False
+                ' Added after the form's own handler, so it runs once that handler has finished.
+                AddHandler form.BW.RunWorkerCompleted, Sub() done = True
+                form.Password = "wrong"
+                form.Args = args
+                RunUntil(Sub() form.BW.RunWorkerAsync(args), Function() done)
+                Assert.True(done, "the completion handler did not finish")
+            End Using
+        Next
+
+        Assert.True(IO.File.Exists(part))
+        Assert.True(IO.File.Exists(zipPath))
     End Sub
 
     <Fact>
