@@ -431,13 +431,13 @@ Public Class Form1
             ' (the latter has a path of "%windir%explorer.exe", while the former has that
             ' expanded to "c:\windows\explorer.exe", where c: is the drive where WIndows resides).
             ' This code prevents us from seeing shell instances that aren't really those.
-            Dim pupil As SHDocVw.InternetExplorer = TryCast(Xpl, SHDocVw.InternetExplorer)
-            If pupil.FullName.IndexOf("explorer.exe", StringComparison.InvariantCultureIgnoreCase) > -1 Then
-                LocationFolder = pupil.LocationURL.Remove(0, 8).Replace("/", "\")
+            Dim ExplorerWindow As SHDocVw.InternetExplorer = TryCast(Xpl, SHDocVw.InternetExplorer)
+            If ExplorerWindow.FullName.IndexOf("explorer.exe", StringComparison.InvariantCultureIgnoreCase) > -1 Then
+                LocationFolder = ExplorerWindow.LocationURL.Remove(0, 8).Replace("/", "\")
 
                 If LocationFolder = FolderPath Then
                     ' 9 is SW_RESTORE, which brings a minimized window back.
-                    ShowWindow(pupil.HWND, 9)
+                    ShowWindow(ExplorerWindow.HWND, 9)
                     Exit Sub
                 End If
             End If
