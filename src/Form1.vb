@@ -183,8 +183,7 @@ Public Class Form1
             If IO.File.Exists(Args.ArquivoZipX) Then IO.File.Delete(Args.ArquivoZipX)
 
             ' Present Message
-            Dim result As DialogResult = MessageBox.Show(T_RebuildFinished(Lang), T_Rebuild(Lang), _
-                                                         MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(T_RebuildFinished(Lang), T_Rebuild(Lang), MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             ' Open Results Folder
             OpenOrRestoreMinimizedExplorerWindow(Args.DestPathX)
@@ -329,8 +328,7 @@ Public Class Form1
             My.Computer.Audio.Play(My.Resources.Canceled, AudioPlayMode.Background)
 
             ' Present Message
-            Dim result As DialogResult = MessageBox.Show(T_SplittedFilesFound(Lang), T_Rebuild(Lang), _
-                                                         MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(T_SplittedFilesFound(Lang), T_Rebuild(Lang), MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             ' Job Done. Close
             Close()
@@ -370,14 +368,13 @@ Public Class Form1
 
                 'Read the first encrypted entry and extract it:
                 Dim testEntry As ZipEntry = Nothing
-                Dim testStream As IO.Stream = IO.Stream.Null
                 ' Folders carry no data to test, so the first encrypted file is taken. If there is
                 ' none, nothing is extracted and the result is True.
                 testEntry = zip.Entries.FirstOrDefault(Function(entry) entry.IsDirectory = False And entry.UsesEncryption)
                 If (testEntry IsNot Nothing) Then
                     ' Extracting to Stream.Null checks the password and throws the decrypted data
                     ' away.
-                    testEntry.ExtractWithPassword(testStream, password)
+                    testEntry.ExtractWithPassword(IO.Stream.Null, password)
                 End If
             End Using
             result = True
