@@ -227,10 +227,10 @@ Public Class Form1
                         ' VB "/" divides as Double, so 3,000 of 8,000 bytes gives 37.5 * 10 = 375
                         ' before conversion to Integer.
                         BW.ReportProgress((BytesDone * 100 / TotalBytes) * 10, _
-                                          T_Adding(Lang) & " " & ChrW(34) & _
-                                          IO.Path.GetFileName(InputFile) & ChrW(34) & " " & _
-                                          T_To(Lang) & " " & ChrW(34) & _
-                                          IO.Path.GetFileName(OutputFile) & ChrW(34) & "...")
+                                          T_Adding(Lang) & " " & ControlChars.Quote & _
+                                          IO.Path.GetFileName(InputFile) & ControlChars.Quote & " " & _
+                                          T_To(Lang) & " " & ControlChars.Quote & _
+                                          IO.Path.GetFileName(OutputFile) & ControlChars.Quote & "...")
                     Loop While (bytesread > 0)
 
                 End Using
@@ -250,8 +250,8 @@ Public Class Form1
             ' The numerator is all bytes of finished entries plus the bytes of the current entry
             ' so far, so the bar keeps rising across entries.
             BW.ReportProgress(((TotalBytesProcessed + e.BytesTransferred) * 100 / TotalBytesToProcess) * 10, _
-                              T_Unzipping(Lang) & ": " & ChrW(34) & _
-                              e.CurrentEntry.FileName & ChrW(34) & "...")
+                              T_Unzipping(Lang) & ": " & ControlChars.Quote & _
+                              e.CurrentEntry.FileName & ControlChars.Quote & "...")
 
             ' An entry's size is added to the running total only once, on the event where it is
             ' complete, so it is not counted twice.
