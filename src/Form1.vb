@@ -335,7 +335,7 @@ Public Class Form1
         Else
 
             ' Sort Split Files by the number after ".part", so part10 comes after part9
-            SplitFiles.Sort(Function(a, b) Val(IO.Path.GetExtension(a).Substring(5)).CompareTo(Val(IO.Path.GetExtension(b).Substring(5))))
+            SplitFiles = SplitFiles.OrderBy(Function(part) Val(IO.Path.GetExtension(part).Substring(5))).ToList()
 
             ' Ask for TARGET Folder
             Dim TargetFolder As String = BrowseFolderDialog(DestPath)
